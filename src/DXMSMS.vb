@@ -295,7 +295,7 @@ Public Class DXMSMS
         Else
             bb = ">"
             For ii = i1 + 1 To Len(xx)
-                If Not (Mid(xx, ii, 1)) = Chr(&HD) Then
+                If InStr(vbCrLf, Mid(xx, ii, 1)) = 0 Then
                     bb += Mid(xx, ii, 1)
                 Else
                     bb += Environment.NewLine
@@ -306,7 +306,7 @@ Public Class DXMSMS
         End If
 2:
         ' Outside header lines only the twenty residue letters are kept; digits, spaces and line
-        ' breaks are dropped. Header text after ">" is copied up to the carriage return.
+        ' breaks are dropped. Header text after ">" is copied up to the line break, CR or LF.
         For i = i1 To Len(xx)
             c = Mid(xx, i, 1)
             If InStr(aa, c, CompareMethod.Binary) > 0 Then
@@ -316,7 +316,7 @@ Public Class DXMSMS
                 i1 = i
                 bb += Environment.NewLine + ">"
                 For ii = i1 + 1 To Len(xx)
-                    If Not (Mid(xx, ii, 1)) = Chr(&HD) Then
+                    If InStr(vbCrLf, Mid(xx, ii, 1)) = 0 Then
                         bb += Mid(xx, ii, 1)
                     Else
                         bb += Environment.NewLine
@@ -324,7 +324,7 @@ Public Class DXMSMS
                     End If
                 Next ii
 4:
-                ' Skips to the header's carriage return so header letters are not taken as
+                ' Skips to the header's line break so header letters are not taken as
                 ' residues; Next then steps past it.
                 i = ii
             End If
@@ -346,7 +346,7 @@ Public Class DXMSMS
                 ReDim Preserve pns(npr)
                 i1 = i
                 For ii = i1 + 1 To Len(bb)
-                    If Mid(bb, ii, 1) = Chr(&HD) Then
+                    If InStr(vbCrLf, Mid(bb, ii, 1)) > 0 Then
                         Exit For
                     End If
                 Next ii
@@ -406,7 +406,7 @@ Public Class DXMSMS
                 k = k + 1
                 i1 = i
                 For ii = i1 + 1 To Len(bb)
-                    If Not (Mid(bb, ii, 1)) = Chr(&HD) Then
+                    If InStr(vbCrLf, Mid(bb, ii, 1)) = 0 Then
                         pns(k) += Mid(bb, ii, 1)
                     Else
                         GoTo 20
