@@ -148,9 +148,8 @@ Public Class DXMSMS
         ComboBox1.Items.Add("EDC")
         ComboBox1.Items.Add("CBDPS")
         ComboBox1.Items.Add("User")
-        ' Setting SelectedIndex fires CL_Change now, while the mass tables below are still zero,
-        ' so the boxes show zeros. The next line resets CL to 0, and Run calls CL_Change again
-        ' before using it.
+        ' Setting SelectedIndex fires CL_Change now, while the mass tables below are still zero;
+        ' CL_Change is called again once they are filled, so the boxes show the preset's values.
         ComboBox1.SelectedIndex = 8
         CL = 0
 
@@ -270,6 +269,7 @@ Public Class DXMSMS
         CLcli(6) = 264.04845
         CLcli(7) = 0
         CLcli(8) = 0
+        CL_Change()
 
     End Sub
 
@@ -578,6 +578,7 @@ Public Class DXMSMS
 
     Private Sub Digest_Sites_Text_Change() Handles ComboBox2.TextChanged
         ComboBox2.Text = UCase(ComboBox2.Text)
+        ComboBox2.SelectionStart = Len(ComboBox2.Text)
         ds = ComboBox2.Text
         ds = Trim(ds)
         nds = Len(ds)
@@ -609,6 +610,7 @@ Public Class DXMSMS
 
     Private Sub CLSites_Text_Change() Handles ComboBox3.TextChanged
         ComboBox3.Text = UCase(ComboBox3.Text)
+        ComboBox3.SelectionStart = Len(ComboBox3.Text)
         cls = ComboBox3.Text
         cls = Trim(cls)
         ncls = Len(cls)
@@ -862,7 +864,7 @@ Public Class DXMSMS
     ''' </summary>
     Private Function CLS_Condition() As Boolean
         CLS_Condition = False
-        If cls = "all" Then
+        If UCase(cls) = "ALL" Then
             CLS_Condition = True
             Exit Function
         ElseIf seq(j - 1, k) = "-" Then
@@ -948,7 +950,7 @@ Public Class DXMSMS
         ii2 = False
         DS_Condition = False
 
-        If ds = "all" Then
+        If UCase(ds) = "ALL" Then
             DS_Condition = True
             Exit Function
         ElseIf k > npr - 4 Then

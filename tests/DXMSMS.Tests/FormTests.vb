@@ -30,6 +30,13 @@ Public Class FormTests
         Return f.ListBox1.Items.Cast(Of String)().ToArray()
     End Function
 
+    Private Shared Sub TypeInto(box As ComboBox, text As String)
+        box.Text = ""
+        For Each key In text
+            box.SelectedText = key
+        Next
+    End Sub
+
     Private Shared Function Headers(lines As String()) As String()
         Return lines.Where(Function(l) l.EndsWith(" ppm ")).ToArray()
     End Function
@@ -117,6 +124,8 @@ Public Class FormTests
         f.ComboBox2.SelectedIndex = 5
         Dim all = Headers(Run()).Length
         Assert.True(all > 2, all.ToString())
+        TypeInto(f.ComboBox2, "all ")
+        Assert.Equal(all, Headers(Run()).Length)
         f.ComboBox2.SelectedIndex = 0
 
         f.ComboBox3.Text = "r"
@@ -125,6 +134,8 @@ Public Class FormTests
         Assert.Contains(Sample, Run())
         f.CheckBox4.CheckState = CheckState.Unchecked
         f.ComboBox3.SelectedIndex = 3
+        Assert.Contains(Sample, Run())
+        TypeInto(f.ComboBox3, "all ")
         Assert.Contains(Sample, Run())
     End Sub
 
