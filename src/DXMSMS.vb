@@ -74,9 +74,9 @@ Public Class DXMSMS
     Dim frt As Double
     Dim dxfrt As Double
     Dim clprt As Double
-    Dim H As Object = 1.00783
-    Dim H2O As Object = 18.01057
-    Dim H3O As Object = 19.01839
+    Dim H As Double = 1.00783
+    Dim H2O As Double = 18.01057
+    Dim H3O As Double = 19.01839
     Dim DXU(0 To 5) As Double
     Dim DXCde(0 To 5) As Double
     Dim DXCi(0 To 5) As Double
@@ -237,7 +237,7 @@ Public Class DXMSMS
         CLM(4) = 338.97455
         CLM(5) = 652.22885
         CLM(6) = 264.04845
-        CLM(7) = -19.01839
+        CLM(7) = -H3O
         CLM(8) = 508.08899
 
         CLcl1(0) = 0
